@@ -781,9 +781,9 @@ Public Class Form1
         End If
     End Sub
 
-    Private Async Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Guardar la lista de dispositivos al cerrar
-        Await Task.Run(Sub()
+        Task.Run(Sub()
                            appConfig.Devices.Clear()
 
                            For Each row As DataGridViewRow In dgvIPs.Rows
@@ -797,7 +797,7 @@ Public Class Form1
                            Next
 
                            appConfig.SaveConfig(configFilePath)
-                       End Sub)
+                       End Sub).Wait()
     End Sub
 
 
