@@ -1,0 +1,73 @@
+''' <summary>
+''' The monitoring round and the countdown that starts it. Only loopback answers in the tests'
+''' network namespace, so 192.0.2.1 stands for a device that is down.
+''' </summary>
+Public Class MonitoringTests
+    <Fact>
+    Public Sub Round_MarksOkFailedAndInvalidIp_AndRecordsTheFailure()
+        Using form = OpenForm1(ConfigWith("127.0.0.1", "loopback", "192.0.2.1", "apagado", "300.1.1.1", "mala"))
+            CallPrivate(form, "RealizarPing")
+
+            Assert.Equal("OK", Cell(form, 0, "Status"))
+            Assert.Matches("^\d+ ms$", Cell(form, 0, "Latency"))
+            Assert.Equal(DateTime.Now.ToString("dd-MM-yyyy"), Cell(form, 0, "Date"))
+            Assert.Equal("Failed", Cell(form, 1, "Status"))
+            Assert.Equal("N/A", Cell(form, 1, "Latency"))
+            Assert.Equal("Invalid IP", Cell(form, 2, "Status"))
+            Assert.Equal({"192.0.2.1 Failed"}, HistoryEvents(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Round_DeviceThatFailedAndNowAnswers_IsRecordedAsRecovered()
+        Using form = OpenForm1(ConfigWith("127.0.0.1", "loopback"))
+            form.dgvIPs.Rows(0).Cells("LastStatus").Value = "Failed"
+
+            CallPrivate(form, "RealizarPing")
+            CallPrivate(form, "RealizarPing")
+
+            Assert.Equal("OK", Cell(form, 0, "LastStatus"))
+            Assert.Equal({"127.0.0.1 Recovered"}, HistoryEvents(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Countdown_RunsARoundWhenItReachesZero_AndStartsOver()
+        Dim config = ConfigWith("127.0.0.1", "loopback")
+        config.PingInterval = 1
+        Using form = OpenForm1(config)
+            CallPrivate(form, "pingTimer_Tick", Nothing, EventArgs.Empty)
+            Assert.Equal("0", Cell(form, 0, "RemainingTime"))
+            Assert.Equal("", Cell(form, 0, "Status"))
+
+            CallPrivate(form, "pingTimer_Tick", Nothing, EventArgs.Empty)
+
+            Assert.True(WaitFor(Function() Cell(form, 0, "Status") = "OK"))
+            Assert.Equal(1, PrivateField(form, "tiempoRestante"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StopButton_StopsTheCountdown_AndStartsItAgain()
+        Using form = OpenForm1(ConfigWith())
+            Dim pingTimer = CType(PrivateField(form, "_pingTimer"), Timer)
+
+            form.Btimer.PerformClick()
+            Assert.False(pingTimer.Enabled)
+            Assert.Equal("Activar", form.Btimer.Text)
+
+            form.Btimer.PerformClick()
+            Assert.True(pingTimer.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewInterval_RestartsTheCountdown_AndIsSaved()
+        Using form = OpenForm1(ConfigWith())
+            form.nudIntervalo.Value = 7
+
+            Assert.Equal(7, PrivateField(form, "tiempoRestante"))
+            Assert.True(WaitFor(Function() AppConfig.LoadConfig("config.json").PingInterval = 7))
+        End Using
+    End Sub
+End Class
