@@ -12,6 +12,8 @@ fi
 
 ip link set lo up
 work=$(mktemp -d)
+mkdir "$work/tmp" "$work/home"
+export TMPDIR="$work/tmp"
 trap 'kill $(jobs -p) 2>/dev/null; wait 2>/dev/null; rm -rf "$work"' EXIT
 
 mariadb-install-db --user=root --datadir="$work/db" >/dev/null
@@ -32,8 +34,9 @@ SQL
 mariadb --socket="$work/db.sock" -u root pingmonitor < src/schema.sql
 
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/PingMonitorApp.Tests.dll \
-    -xml "$work/results.xml" -noshadow || true
+# A home of its own: Mono keeps the file dialogs' last folder there.
+HOME="$work/home" timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/PingMonitorApp.Tests.dll \
+    -xml "$work/results.xml" -noshadow ${XUNIT_ARGS:-} || true
 passed=$(grep -o -m1 'passed="[0-9]*"' "$work/results.xml" | tr -dc 0-9)
 failed=$(grep -o -m1 'failed="[0-9]*"' "$work/results.xml" | tr -dc 0-9)
 echo "${passed:-0} passed, ${failed:-1} failed"
