@@ -36,8 +36,8 @@ mariadb --socket="$work/db.sock" -u root pingmonitor < src/schema.sql
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 # A home of its own: Mono keeps the file dialogs' last folder there.
 HOME="$work/home" timeout 1200 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/PingMonitorApp.Tests.dll \
-    -xml "$work/results.xml" -noshadow ${XUNIT_ARGS:-} || true
-passed=$(grep -o -m1 'passed="[0-9]*"' "$work/results.xml" | tr -dc 0-9)
-failed=$(grep -o -m1 'failed="[0-9]*"' "$work/results.xml" | tr -dc 0-9)
+    -xml "$work/results.xml" -noshadow || true
+passed=$(grep -o -m1 'passed="[0-9]*"' "$work/results.xml" 2>/dev/null | tr -dc 0-9 || true)
+failed=$(grep -o -m1 'failed="[0-9]*"' "$work/results.xml" 2>/dev/null | tr -dc 0-9 || true)
 echo "${passed:-0} passed, ${failed:-1} failed"
 [ "${failed:-1}" = 0 ] && [ "${passed:-0}" -gt 0 ]
