@@ -160,38 +160,41 @@ Public Class Form1
                     row.Cells("RemainingTime").Value = tiempoRestante
                 End If
             Next
-        Else
+        ElseIf rondaPing Is Nothing OrElse rondaPing.IsCompleted Then
             ' Resetear el tiempo restante
             tiempoRestante = appConfig.PingInterval
 
             ' Realizar el ping
-            Task.Run(Sub() RealizarPing())
+            rondaPing = Task.Run(Sub() RealizarPing())
         End If
     End Sub
 
     ''' <summary>
     ''' One monitoring round over all committed rows: validate, ping with retries, update the row,
-    ''' record transitions, optionally log to MySQL and send mail.
+    ''' record transitions, optionally log to MySQL and send mail. The rows are listed, read and
+    ''' written on the UI thread, so the user and the countdown can change the grid meanwhile.
     ''' </summary>
     Private Sub RealizarPing()
         Try
-            For Each row As DataGridViewRow In dgvIPs.Rows
-                If row.IsNewRow Then Continue For
+            For Each row As DataGridViewRow In dgvIPs.Invoke(Function() dgvIPs.Rows.Cast(Of DataGridViewRow)().ToList())
+                If dgvIPs.Invoke(Function() row.IsNewRow) Then Continue For
 
-                Dim ip As String = row.Cells("IP").Value.ToString()
-                Dim nombre As String = row.Cells("Name").Value.ToString()
+                Dim ip As String = dgvIPs.Invoke(Function() Convert.ToString(row.Cells("IP").Value))
+                Dim nombre As String = dgvIPs.Invoke(Function() Convert.ToString(row.Cells("Name").Value))
                 ' A cell that was never set yields "Unknown", and rows added by this form start
                 ' with "". Neither equals "Failed", so a device's first failure after load always
                 ' counts as a new failure.
-                Dim lastStatus As String = If(row.Cells("LastStatus").Value Is Nothing, "Unknown", row.Cells("LastStatus").Value.ToString())
+                Dim lastStatus As String = dgvIPs.Invoke(Function() If(row.Cells("LastStatus").Value Is Nothing, "Unknown", row.Cells("LastStatus").Value.ToString()))
 
                 ' Verificar si la IP es válida
                 If Not ValidarIP(ip) Then
-                    row.Cells("Status").Value = "Invalid IP"
-                    row.Cells("Status").Style.BackColor = Color.Yellow
-                    row.Cells("Latency").Value = "N/A"
-                    row.Cells("Date").Value = DateTime.Now.ToString("dd-MM-yyyy")
-                    row.Cells("Time").Value = DateTime.Now.ToString("HH:mm:ss")
+                    dgvIPs.Invoke(Sub()
+                                      row.Cells("Status").Value = "Invalid IP"
+                                      row.Cells("Status").Style.BackColor = Color.Yellow
+                                      row.Cells("Latency").Value = "N/A"
+                                      row.Cells("Date").Value = DateTime.Now.ToString("dd-MM-yyyy")
+                                      row.Cells("Time").Value = DateTime.Now.ToString("HH:mm:ss")
+                                  End Sub)
                     Continue For
                 End If
 
@@ -209,14 +212,18 @@ Public Class Form1
                 Next
 
                 ' Actualizar la interfaz de usuario con la fecha y hora del ping
-                row.Cells("Date").Value = DateTime.Now.ToString("dd-MM-yyyy")
-                row.Cells("Time").Value = DateTime.Now.ToString("HH:mm:ss")
+                dgvIPs.Invoke(Sub()
+                                  row.Cells("Date").Value = DateTime.Now.ToString("dd-MM-yyyy")
+                                  row.Cells("Time").Value = DateTime.Now.ToString("HH:mm:ss")
+                              End Sub)
 
                 ' Actualizar el estado del ping en la interfaz de usuario
                 If pingSuccess Then
-                    row.Cells("Status").Value = "OK"
-                    row.Cells("Status").Style.BackColor = Color.Green
-                    row.Cells("Latency").Value = $"{pingLatency} ms"
+                    dgvIPs.Invoke(Sub()
+                                      row.Cells("Status").Value = "OK"
+                                      row.Cells("Status").Style.BackColor = Color.Green
+                                      row.Cells("Latency").Value = $"{pingLatency} ms"
+                                  End Sub)
 
                     ' Guardar acierto en la base de datos MySQL si está activado
                     If chkGuardarMySQL.Checked Then
@@ -225,18 +232,20 @@ Public Class Form1
 
                     ' Verificar si el dispositivo se ha recuperado
                     If lastStatus = "Failed" Then
-                        pendingRecoveries.Add($"{nombre} ({ip})")
                         ' Agregar la recuperación al historial
                         dgvHistorial.Invoke(Sub()
+                                                pendingRecoveries.Add($"{nombre} ({ip})")
                                                 dgvHistorial.Rows.Add(ip, nombre, DateTime.Now.ToString("dd-MM-yyyy"), DateTime.Now.ToString("HH:mm:ss"), "Recovered", $"{pingLatency} ms")
                                             End Sub)
                     End If
 
-                    row.Cells("LastStatus").Value = "OK"
+                    dgvIPs.Invoke(Sub() row.Cells("LastStatus").Value = "OK")
                 Else
-                    row.Cells("Status").Value = "Failed"
-                    row.Cells("Status").Style.BackColor = Color.Red
-                    row.Cells("Latency").Value = "N/A"
+                    dgvIPs.Invoke(Sub()
+                                      row.Cells("Status").Value = "Failed"
+                                      row.Cells("Status").Style.BackColor = Color.Red
+                                      row.Cells("Latency").Value = "N/A"
+                                  End Sub)
 
                     ' Agregar la caída al historial
                     dgvHistorial.Invoke(Sub()
@@ -256,7 +265,7 @@ Public Class Form1
 
                     ' LastStatus is written last so that every check in this round sees the
                     ' previous round's result.
-                    row.Cells("LastStatus").Value = "Failed"
+                    dgvIPs.Invoke(Sub() row.Cells("LastStatus").Value = "Failed")
                 End If
             Next
 
@@ -265,7 +274,7 @@ Public Class Form1
                                     dgvHistorial.Refresh()
                                 End Sub)
         Catch ex As Exception
-            LEstado.Text = "Estado > Error en la operación de ping: " & ex.Message
+            Invoke(Sub() LEstado.Text = "Estado > Error en la operación de ping: " & ex.Message)
         End Try
     End Sub
 
@@ -329,14 +338,14 @@ Public Class Form1
                 smtp.Send(message)
 
                 ' Actualizar estado cuando el correo se envía correctamente
-                LEstado.Text = "Estado > Correo enviado correctamente."
+                Invoke(Sub() LEstado.Text = "Estado > Correo enviado correctamente.")
 
                 ' Desconectar del servidor de manera ordenada.
                 smtp.Disconnect(True)
             End Using
         Catch ex As SmtpCommandException
             ' Manejo de errores específicos de SMTP
-            LEstado.Text = "Estado > Error SMTP al enviar correo:" & ex.StatusCode & ex.Message
+            Invoke(Sub() LEstado.Text = "Estado > Error SMTP al enviar correo:" & ex.StatusCode & ex.Message)
 
         Catch ex As Exception
             ' Manejo de errores generales
@@ -488,10 +497,10 @@ Public Class Form1
 
 
             ' Actualizar estado
-            LEstado.Text = "Estado > Fallo del Ping insertado en la base de datos correctamente. "
+            Invoke(Sub() LEstado.Text = "Estado > Fallo del Ping insertado en la base de datos correctamente. ")
         Catch ex As MySqlException
             ' Manejar errores de conexión o ejecución
-            LEstado.Text = "Estado > Error al insertar en la base de datos. " & ex.Message
+            Invoke(Sub() LEstado.Text = "Estado > Error al insertar en la base de datos. " & ex.Message)
         End Try
     End Sub
 
@@ -518,10 +527,10 @@ Public Class Form1
 
 
             ' Actualizar estado
-            LEstado.Text = "Estado > Acierto insertado en la base de datos correctamente. "
+            Invoke(Sub() LEstado.Text = "Estado > Acierto insertado en la base de datos correctamente. ")
         Catch ex As MySqlException
             ' Manejar errores de conexión o ejecución
-            LEstado.Text = "Estado > Error al insertar en la base de datos. " & ex.Message
+            Invoke(Sub() LEstado.Text = "Estado > Error al insertar en la base de datos. " & ex.Message)
         End Try
     End Sub
 

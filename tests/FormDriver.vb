@@ -49,9 +49,9 @@ Module FormDriver
         Return form.dgvHistorial.Rows.Cast(Of DataGridViewRow)().Select(Function(r) $"{r.Cells("HistIP").Value} {r.Cells("HistEvent").Value}").ToList()
     End Function
 
-    ''' <summary>Keeps the window's messages flowing until the condition holds or 20 s pass.</summary>
-    Public Function WaitFor(condition As Func(Of Boolean)) As Boolean
-        Dim limit = DateTime.Now.AddSeconds(20)
+    ''' <summary>Keeps the window's messages flowing until the condition holds or the seconds pass.</summary>
+    Public Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20) As Boolean
+        Dim limit = DateTime.Now.AddSeconds(seconds)
         While Not condition() AndAlso DateTime.Now < limit
             Application.DoEvents()
             Threading.Thread.Sleep(20)
