@@ -117,39 +117,44 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The save runs in the background, and the message box does not wait for it to finish.
+    ''' The save runs in the background, and the message box waits for it and tells whether it worked.
     ''' </summary>
     Private Sub btnGuardarDispositivos_Click(sender As Object, e As EventArgs) Handles btnGuardarDispositivos.Click
         ' Mostrar mensaje de guardado
-        Task.Run(Sub()
-                     ' Limpiar la lista actual de dispositivos en appConfig.Devices
-                     appConfig.Devices.Clear()
+        Try
+            Task.Run(Sub()
+                         ' Limpiar la lista actual de dispositivos en appConfig.Devices
+                         appConfig.Devices.Clear()
 
-                     ' Leer los datos actuales de la tabla y guardarlos en config.json
-                     For Each row As DataGridViewRow In dgvIPs.Rows
-                         If Not row.IsNewRow Then
-                             ' Both the IP and Name cells must hold a value. An empty cell's Value
-                             ' is Nothing, and ToString throws on it.
-                             Dim dispositivo As New Device With {
-                        .IP = row.Cells("IP").Value.ToString(),
-                        .Name = row.Cells("Name").Value.ToString()
-                    }
-                             appConfig.Devices.Add(dispositivo)
-                         End If
-                     Next
+                         ' Leer los datos actuales de la tabla y guardarlos en config.json
+                         For Each row As DataGridViewRow In dgvIPs.Rows
+                             If Not row.IsNewRow Then
+                                 ' An empty cell's Value is Nothing, which Convert.ToString saves as "".
+                                 Dim dispositivo As New Device With {
+                            .IP = Convert.ToString(row.Cells("IP").Value),
+                            .Name = Convert.ToString(row.Cells("Name").Value)
+                        }
+                                 appConfig.Devices.Add(dispositivo)
+                             End If
+                         Next
 
-                     ' Guardar la configuración actualizada en un archivo JSON
-                     appConfig.SaveConfig(configFilePath)
-                 End Sub)
+                         ' Guardar la configuración actualizada en un archivo JSON
+                         appConfig.SaveConfig(configFilePath)
+                     End Sub).Wait()
 
-        MessageBox.Show("Lista de dispositivos guardada correctamente.", "Guardar Dispositivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Lista de dispositivos guardada correctamente.", "Guardar Dispositivos", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As AggregateException
+            MessageBox.Show("Error al guardar la lista de dispositivos: " & ex.InnerException.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private tiempoRestante As Integer
+    Private rondaPing As Task
 
     ''' <summary>
     ''' This runs on the UI thread once per second. At zero it resets the countdown and starts the
-    ''' round on a pool thread, so Ping.Send does not freeze the window.
+    ''' round on a pool thread, so Ping.Send does not freeze the window. While the last round still
+    ''' runs, the countdown stays at zero and the next round starts once it has ended.
     ''' </summary>
     Private Sub pingTimer_Tick(sender As Object, e As EventArgs) Handles pingTimer.Tick
         If tiempoRestante > 0 Then
@@ -798,8 +803,8 @@ Public Class Form1
                            For Each row As DataGridViewRow In dgvIPs.Rows
                                If Not row.IsNewRow Then
                                    Dim dispositivo As New Device With {
-                                       .IP = row.Cells("IP").Value.ToString(),
-                                       .Name = row.Cells("Name").Value.ToString()
+                                       .IP = Convert.ToString(row.Cells("IP").Value),
+                                       .Name = Convert.ToString(row.Cells("Name").Value)
                                    }
                                    appConfig.Devices.Add(dispositivo)
                                End If

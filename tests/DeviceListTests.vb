@@ -35,11 +35,16 @@ Public Class DeviceListTests
     Public Sub SaveListButton_WritesTheGridsDevices()
         Using form = OpenForm1(ConfigWith())
             form.dgvIPs.Rows.Add("10.0.0.1", "router")
+            form.dgvIPs.Rows.Add("10.0.0.2")
 
             Dim captions = Answering({}, Sub() form.btnGuardarDispositivos.PerformClick())
 
             Assert.Equal({"Guardar Dispositivos"}, captions)
-            Assert.True(WaitFor(Function() SavedDevices() = "10.0.0.1 router"))
+            Assert.True(WaitFor(Function() SavedDevices() = "10.0.0.1 router;10.0.0.2 "))
+
+            File.Delete("config.json")
+            Directory.CreateDirectory("config.json")
+            Assert.Equal({"Error"}, Answering({}, Sub() form.btnGuardarDispositivos.PerformClick()))
         End Using
     End Sub
 
@@ -80,12 +85,13 @@ Public Class DeviceListTests
         form.Show()
         form.dgvIPs.Rows.Add("127.0.0.1", "loopback")
         form.dgvIPs.Rows.Add("10.0.0.1", "router")
+        form.dgvIPs.Rows.Add("10.0.0.2")
         Dim savedWhenClosed As String = Nothing
         AddHandler form.FormClosed, Sub() savedWhenClosed = SavedDevices()
 
         form.Close()
 
-        Assert.Equal("127.0.0.1 loopback;10.0.0.1 router", savedWhenClosed)
+        Assert.Equal("127.0.0.1 loopback;10.0.0.1 router;10.0.0.2 ", savedWhenClosed)
     End Sub
 
     <Fact>
