@@ -303,13 +303,14 @@ Public Class Form1
     Private Function PingHost(ip As String) As Tuple(Of Boolean, Long)
         ' Realizar un ping y devolver el resultado y la latencia
         Try
-            Dim pingSender As New System.Net.NetworkInformation.Ping()
-            Dim reply As System.Net.NetworkInformation.PingReply = pingSender.Send(ip)
-            If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
-                Return New Tuple(Of Boolean, Long)(True, reply.RoundtripTime)
-            Else
-                Return New Tuple(Of Boolean, Long)(False, -1)
-            End If
+            Using pingSender As New System.Net.NetworkInformation.Ping()
+                Dim reply As System.Net.NetworkInformation.PingReply = pingSender.Send(ip)
+                If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
+                    Return New Tuple(Of Boolean, Long)(True, reply.RoundtripTime)
+                Else
+                    Return New Tuple(Of Boolean, Long)(False, -1)
+                End If
+            End Using
         Catch ex As Exception
             Return New Tuple(Of Boolean, Long)(False, -1)
         End Try
@@ -724,17 +725,18 @@ Public Class Form1
     Private Sub EscanearIP(ip As String)
         ' Intenta hacer ping a la IP y, si tiene éxito, añádela a la tabla
         Try
-            Dim pingSender As New System.Net.NetworkInformation.Ping()
-            ' The 1000 ms timeout bounds each probe. Errors are dropped, so an unreachable address
-            ' just adds no row.
-            Dim reply As System.Net.NetworkInformation.PingReply = pingSender.Send(ip, 1000) ' Tiempo de espera de 1 segundo
+            Using pingSender As New System.Net.NetworkInformation.Ping()
+                ' The 1000 ms timeout bounds each probe. Errors are dropped, so an unreachable address
+                ' just adds no row.
+                Dim reply As System.Net.NetworkInformation.PingReply = pingSender.Send(ip, 1000) ' Tiempo de espera de 1 segundo
 
-            If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
-                ' Añadir la IP exitosamente alcanzada a la tabla
-                Invoke(Sub()
-                           dgvIPs.Rows.Add(ip, "Dispositivo Detectado", "", "", "", "", appConfig.PingInterval, "")
-                       End Sub)
-            End If
+                If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
+                    ' Añadir la IP exitosamente alcanzada a la tabla
+                    Invoke(Sub()
+                               dgvIPs.Rows.Add(ip, "Dispositivo Detectado", "", "", "", "", appConfig.PingInterval, "")
+                           End Sub)
+                End If
+            End Using
         Catch ex As Exception
             ' Ignorar errores silenciosamente
         End Try
