@@ -449,7 +449,7 @@ Public Class Form1
     ''' Only pingTimer is toggled; the recovery timer keeps running. PictureBox4 is shown while
     ''' polling is active.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Btimer.Click
+    Private Sub Btimer_Click(sender As Object, e As EventArgs) Handles Btimer.Click
         If pingTimer.Enabled = True Then
             pingTimer.Enabled = False
             Btimer.Text = "Activar"
@@ -464,7 +464,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Try
 
 
